@@ -13,6 +13,7 @@ using System.Drawing;
 using Sensoray;
 using static Sensoray.S2226;
 using IPAddressControlLib;
+using app_2226_vbdemo;
 
 namespace app_2226_csharpwpf
 {
@@ -1254,9 +1255,9 @@ namespace app_2226_csharpwpf
             aboutBox.CpuFirmware = string.Format("0x{0:x}", dll_vers);
             aboutBox.UsbFirmware = string.Format("0x{0:x}", usb_vers);
             aboutBox.BoardID = string.Format("0x{0:x}", board_id);
-            aboutBox.Driver = string.Format("{0}.{1}.{2}.{3}", (sdk_vers[0] >> 24) & 0xFF, (sdk_vers[0] >> 16) & 0xFF, (sdk_vers[0] >> 8) & 0xFF, (sdk_vers[0] & 0xFF));
-            aboutBox.Proxy = string.Format("{0}.{1}.{2}.{3}", (sdk_vers[1] >> 24) & 0xFF, (sdk_vers[1] >> 16) & 0xFF, (sdk_vers[1] >> 8) & 0xFF, (sdk_vers[1] & 0xFF));
-            aboutBox.Dll = string.Format("{0}.{1}.{2}.{3}", (sdk_vers[2] >> 24) & 0xFF, (sdk_vers[2] >> 16) & 0xFF, (sdk_vers[2] >> 8) & 0xFF, (sdk_vers[2] & 0xFF));
+            aboutBox.DriverVersion = string.Format("{0}.{1}.{2}.{3}", (sdk_vers[0] >> 24) & 0xFF, (sdk_vers[0] >> 16) & 0xFF, (sdk_vers[0] >> 8) & 0xFF, (sdk_vers[0] & 0xFF));
+            aboutBox.ProxyVersion = string.Format("{0}.{1}.{2}.{3}", (sdk_vers[1] >> 24) & 0xFF, (sdk_vers[1] >> 16) & 0xFF, (sdk_vers[1] >> 8) & 0xFF, (sdk_vers[1] & 0xFF));
+            aboutBox.DllVersion = string.Format("{0}.{1}.{2}.{3}", (sdk_vers[2] >> 24) & 0xFF, (sdk_vers[2] >> 16) & 0xFF, (sdk_vers[2] >> 8) & 0xFF, (sdk_vers[2] & 0xFF));
 
             aboutBox.ShowDialog();
         }

@@ -137,7 +137,7 @@ namespace app_2226_csharpwpf
         {
             // Part of the sequence written on Apply and OK; the same order is kept for both
             // buttons.
-            S2226.SetAudioGain((int)sldGain.Value, (int)sldVolume.Value, m_hdev);
+            S2226.SetAudioGain((int)sldGain.Value, (int)sldGain.Value, m_hdev);
             // One checkbox and one slider drive both arguments of each pair, so both channels
             // always get the same AGC state and level.
             S2226.SetAudioAgc((bool)cbAGC.IsChecked, (bool)cbAGC.IsChecked,

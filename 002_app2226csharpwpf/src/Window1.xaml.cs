@@ -9,6 +9,7 @@ using System.Windows.Interop;
 
 
 using static Sensoray.S2226;    
+using app_2226_vbdemo;
 
 
 namespace app_2226_csharpwpf
@@ -1229,17 +1230,17 @@ if((result < 0) || (i == 0)) {
             aboutBox.BoardID = string.Format("0x{0:x}", boardId);
             // Each SDK version packs four bytes, most significant first. For example, 0x01020304
             // shows as 1.2.3.4.
-            aboutBox.Driver = string.Format("{0}.{1}.{2}.{3}",
+            aboutBox.DriverVersion = string.Format("{0}.{1}.{2}.{3}",
                 (version[0] >> 24) & 0xff,
                 (version[0] >> 16) & 0xff,
                 (version[0] >> 8) & 0xff,
                 (version[0] >> 0) & 0xff);
-            aboutBox.Proxy = string.Format("{0}.{1}.{2}.{3}",
+            aboutBox.ProxyVersion = string.Format("{0}.{1}.{2}.{3}",
                 (version[1] >> 24) & 0xff,
                 (version[1] >> 16) & 0xff,
                 (version[1] >> 8) & 0xff,
                 (version[1] >> 0) & 0xff);
-            aboutBox.Dll = string.Format("{0}.{1}.{2}.{3}",
+            aboutBox.DllVersion = string.Format("{0}.{1}.{2}.{3}",
                 (version[2] >> 24) & 0xff,
                 (version[2] >> 16) & 0xff,
                 (version[2] >> 8) & 0xff,

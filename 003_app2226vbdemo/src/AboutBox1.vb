@@ -125,6 +125,14 @@ Public NotInheritable Class AboutBox1
     ''' These properties read and write the label text directly. Until set, the getters return the
     ''' designer's placeholder text.
     ''' </summary>
+    Public Property SerialNumber As String
+        Set(value As String)
+            txtSerial.Text = value
+        End Set
+        Get
+            Return txtSerial.Text
+        End Get
+    End Property
     Public Property UsbFirmware As String
         Set(value As String)
             m_sUsbFirmware.Text = value

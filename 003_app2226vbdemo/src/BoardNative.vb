@@ -169,7 +169,7 @@ Module BoardNative
     Declare Function S2226_GetLevel Lib "mid2226_x64.dll" (ByVal param As Integer, ByRef value As Integer, ByVal devid As Integer) As Integer
 
     Declare Function S2226_SetAudioGain Lib "mid2226_x64.dll" (ByVal gainL As Integer, ByVal gainR As Integer, ByVal devid As Integer) As Integer
-    Declare Function S2226_GetAudioGain Lib "mid2226_x64.dll" (ByRef gainL As Integer, ByVal gainR As Integer, ByVal devid As Integer) As Integer
+    Declare Function S2226_GetAudioGain Lib "mid2226_x64.dll" (ByRef gainL As Integer, ByRef gainR As Integer, ByVal devid As Integer) As Integer
 
 
     Declare Function S2226_SetAudioAgc Lib "mid2226_x64.dll" (ByVal bOnL As Boolean, ByVal bOnR As Boolean, ByVal gainL As Integer, ByVal gainR As Integer, ByVal devid As Integer) As Integer

@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Form1
     Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents m_cmbBoard As System.Windows.Forms.ComboBox
@@ -65,4 +81,46 @@ Partial Class Form1
     Friend WithEvents picPreview As System.Windows.Forms.Panel
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents m_cmbPreview As System.Windows.Forms.ComboBox
+    Friend WithEvents m_cmbDecodeUdp As System.Windows.Forms.ComboBox
+    Friend WithEvents m_sldrBitmapX As System.Windows.Forms.TrackBar
+    Friend WithEvents m_sldrBitmapY As System.Windows.Forms.TrackBar
+    Friend WithEvents chkStreamPreview As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDecodePreview As System.Windows.Forms.CheckBox
+    Friend WithEvents m_radioReceive As System.Windows.Forms.RadioButton
+    Friend WithEvents m_radioSend As System.Windows.Forms.RadioButton
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnLaunchAudio As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuResetLevels As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AudioRoutingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MpegInToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMpegLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMpegTone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMpegSdi As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLineOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLineLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLineMpeg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLineSdi As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SDIOutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSdiLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSdiMpeg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSdiTone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSdiSdi As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuAudioConfig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents m_bOSCEnable As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InputSelectionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents m_bTestInputs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents m_bAdapterBoard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class
