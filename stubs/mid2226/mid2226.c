@@ -184,7 +184,7 @@ static void draw_image(unsigned char *rgb, int w, int h, int x0, int y0, const c
     fclose(f);
 }
 
-/* the current picture: colour bars at the input's size with the applied overlays */
+/* the current picture: colour bars at the input's size, at the levels, with the applied overlays */
 static unsigned char *make_rgb(board_t *b, int *w, int *h)
 {
     input_size(b, w, h);
@@ -193,6 +193,11 @@ static unsigned char *make_rgb(board_t *b, int *w, int *h)
         return NULL;
     for (int x = 0; x < *w; x++)
         fill_rect(rgb, *w, *h, x, 0, 1, *h, bars_rgb[x * 8 / *w][0] << 16 | bars_rgb[x * 8 / *w][1] << 8 | bars_rgb[x * 8 / *w][2]);
+    /* contrast (68 is unity) and brightness (128 is no change) */
+    for (size_t i = 0; i < (size_t)*w * *h * 3; i++) {
+        int v = rgb[i] * b->levels[0] / 68 + b->levels[1] - 128;
+        rgb[i] = v < 0 ? 0 : v > 255 ? 255 : v;
+    }
     for (int i = 0; i < MAX_OVERLAYS; i++) {
         overlay_t *o = &b->applied[i];
         if (!o->used)
