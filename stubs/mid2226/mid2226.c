@@ -53,8 +53,8 @@ typedef struct {
     int mux_mpeg_in, mux_line_out, mux_sdi_out;
     int mtr_hold_time, mtr_release, mtr_test, mtr_chn;
     double mtr_peak[2], mtr_peak_at[2];
-    void *notify_wnd, *error_wnd;
-    unsigned notify_msg, error_msg;
+    void *notify_wnd;
+    unsigned notify_msg;
     overlay_t pending[MAX_OVERLAYS], applied[MAX_OVERLAYS];
     /* streams */
     pthread_mutex_t lock;
