@@ -514,7 +514,10 @@ Partial Public Class Form1
     Private Sub btnLaunch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLaunch.Click
         ' Windows 7 (6.1) and later open the file in the program associated with its extension.
         Dim os As Version = Environment.OSVersion.Version
-        If (os.Major > 6) Or ((os.Major = 6) And (os.Minor >= 1)) Then
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            ' Mono on Unix does not hand a document to the desktop's opener: xdg-open does.
+            Process.Start("xdg-open", """" & txtPlayerFilename.Text & """")
+        ElseIf (os.Major > 6) Or ((os.Major = 6) And (os.Minor >= 1)) Then
             Process.Start(txtPlayerFilename.Text, "")
         ElseIf System.IO.File.Exists("C:\Program Files\VideoLan\VLC\vlc.exe") Then
             Process.Start("C:\Program Files\VideoLan\VLC\vlc.exe", txtPlayerFilename.Text)

@@ -212,21 +212,57 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub UpdatePutsTheTextOverlayOnThePicture()
-        ' the text box at X 10, Y 30: back colour 1, white characters
+        ' the text box at X 10, Y 30: back colour 1, white characters; the logo, the light blue
+        ' placeholder Logo.bmp from the working folder, at the bitmap sliders' X and Y
         Dim white As Integer = Color.FromArgb(191, 191, 191).ToArgb()
-        form.chkOverlayText.Checked = True
-        form.txtOverlay.Text = "AB"
-        form.btnUpdate.PerformClick()
-        Using picture As Bitmap = Snapshot()
-            Assert.Equal(Color.FromArgb(0, 0, 1).ToArgb(), picture.GetPixel(10, 31).ToArgb())
-            Assert.Equal(Color.White.ToArgb(), picture.GetPixel(12, 40).ToArgb())
-        End Using
+        Dim yellow As Integer = Color.FromArgb(191, 191, 0).ToArgb()
+        Dim working As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Try
+            form.chkOverlayText.Checked = True
+            form.txtOverlay.Text = "AB"
+            form.chkLogo.Checked = True
+            form.btnUpdate.PerformClick()
+            Using picture As Bitmap = Snapshot()
+                Assert.Equal(Color.FromArgb(0, 0, 1).ToArgb(), picture.GetPixel(10, 31).ToArgb())
+                Assert.Equal(Color.White.ToArgb(), picture.GetPixel(12, 40).ToArgb())
+                Assert.Equal(Color.FromArgb(192, 224, 255).ToArgb(), picture.GetPixel(form.m_sldrBitmapX.Value, form.m_sldrBitmapY.Value).ToArgb())
+            End Using
 
-        form.chkOverlayText.Checked = False
-        form.btnUpdate.PerformClick()
-        Using picture As Bitmap = Snapshot()
-            Assert.Equal(white, picture.GetPixel(10, 31).ToArgb())
-        End Using
+            form.chkOverlayText.Checked = False
+            form.chkLogo.Checked = False
+            form.btnUpdate.PerformClick()
+            Using picture As Bitmap = Snapshot()
+                Assert.Equal(white, picture.GetPixel(10, 31).ToArgb())
+                Assert.Equal(yellow, picture.GetPixel(form.m_sldrBitmapX.Value, form.m_sldrBitmapY.Value).ToArgb())
+            End Using
+        Finally
+            Environment.CurrentDirectory = working
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LaunchHandsTheFileToTheDesktopsOpener()
+        ' an xdg-open first on PATH that writes down the arguments it is given
+        Dim opened As String = Path.Combine(folder, "opened.txt")
+        Dim opener As String = Path.Combine(folder, "xdg-open")
+        System.IO.File.WriteAllText(opener, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" > """ & opened & ".part"" && mv """ & opened & ".part"" """ & opened & """" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x """ & opener & """").WaitForExit()
+        Dim searched As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", folder & ":" & searched)
+        Try
+            Dim file As String = Path.Combine(folder, "my record.mpg")
+            form.txtPlayerFilename.Text = file
+            form.btnLaunch.PerformClick()
+            Dim until As Date = Date.Now.AddSeconds(5)
+            While Not System.IO.File.Exists(opened) AndAlso Date.Now < until
+                Pump(50)
+            End While
+            Assert.Equal(file & vbLf, System.IO.File.ReadAllText(opened))
+            Assert.True(form.Visible)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searched)
+        End Try
     End Sub
 
     <Fact>

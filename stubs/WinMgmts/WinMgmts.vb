@@ -1,13 +1,13 @@
 ' Stand-in for the WMI monikers that AboutBox1 opens with GetObject("winmgmts:..."): there is no
 ' COM and no WMI under Mono. Compiled into 003's project, this GetObject comes before
-' Microsoft.VisualBasic's, answers InstancesOf("Win32_BaseBoard") with the board serial numbers
-' and ExecQuery("Select * from Win32_Processor") with the processor ids that this machine reports
-' in /sys/class/dmi/id and /proc/cpuinfo (none when they can't be read), and hands any other
-' moniker on to Microsoft.VisualBasic.
+' Microsoft.VisualBasic's. On Unix it answers InstancesOf("Win32_BaseBoard") with the board serial
+' numbers and ExecQuery("Select * from Win32_Processor") with the processor ids that this machine
+' reports in /sys/class/dmi/id and /proc/cpuinfo (none when they can't be read). On Windows, and
+' for any other moniker, it hands on to Microsoft.VisualBasic's GetObject (the real WMI).
 Module WinMgmts
 
     Public Function GetObject(ByVal PathName As String) As Object
-        If Not PathName.StartsWith("winmgmts:", StringComparison.OrdinalIgnoreCase) Then
+        If Environment.OSVersion.Platform <> PlatformID.Unix OrElse Not PathName.StartsWith("winmgmts:", StringComparison.OrdinalIgnoreCase) Then
             Return Interaction.GetObject(PathName)
         End If
         Return New WmiService()
