@@ -57,7 +57,7 @@ namespace app_2226_csharpwpf
             if (msg == WM_DEVICEEVENT)
             {
                 // One WM_DEVICEEVENT can report several things, so each condition is tested on its
-                // own rather than as an else chain.
+                // own rather than as an else chain, but nothing more once the board is removed.
                 if (S2226.TestDeviceRemoval(m_hdev) == 1)
                 {
                     MessageBox.Show("2226 Removed");
@@ -69,6 +69,7 @@ namespace app_2226_csharpwpf
 
                     // Destroy Window
                     DestroyWindow(hwnd);
+                    return IntPtr.Zero;
                 }
                 // Playback ended on its own, so the encoder is stopped and the controls are
                 // returned to the idle layout just as the Stop button would do.
@@ -118,12 +119,12 @@ namespace app_2226_csharpwpf
             dev_cnt = 1;
             hr = S2226.Enumerate(ref dev_cnt, board_info);
 
-            // A negative result or zero boards closes the window before any board is opened, so no
+            // A negative result or zero boards ends the program before any board is opened, so no
             // later handler runs against a device.
             if ((hr < 0) || (dev_cnt == 0))
             {
                 MessageBox.Show("No Devices Found");
-                this.Close();
+                Application.Current.Shutdown();
                 return;
             }
 
@@ -146,7 +147,9 @@ namespace app_2226_csharpwpf
             try
             {
                 m_devid = 0;
-                // Board 0 is always opened first, whatever board the list shows.
+                // Board 0 is always opened first, whatever board the list shows. The selection
+                // above has already opened it, so that handle is closed first.
+                S2226.CloseBoard(m_hdev);
                 m_hdev = S2226.OpenBoard(m_devid);
             }
             catch (System.Exception ex)
@@ -1154,8 +1157,11 @@ namespace app_2226_csharpwpf
             // 2226 SDK so that the SDK can request the window to repaint and it will. This happens
             // perhaps when the overlays have been cut off. Calling this function when not needed
             // is harmless, but it will restore the surface when needed.
-            IntPtr hdc = picPreview.CreateGraphics().GetHdc();
+            Graphics g = picPreview.CreateGraphics();
+            IntPtr hdc = g.GetHdc();
             S2226.Repaint(ref hdc,m_hdev);
+            g.ReleaseHdc();
+            g.Dispose();
         }
 
         private void btnStartPlayBack_Click(object sender, RoutedEventArgs e)

@@ -37,7 +37,7 @@ namespace app_2226_csharpwpf
             sldGain.Maximum = 118.0;
 
             sldVolume.Minimum = 0.0;
-            sldVolume.Maximum = 127.0;
+            sldVolume.Maximum = 128.0;
 
             // Both ref arguments share iValue, so only whatever the SDK writes last survives; the
             // slider shows one value for both channels.

@@ -183,8 +183,7 @@ namespace app_2226_csharpwpf
             if (msg == WM_DEVICEEVENT)
             {
                 // On a device event, removal is checked first. After the board is closed on
-                // removal, the decode-done test that follows still runs against the same closed
-                // handle.
+                // removal, nothing more is asked of the closed handle.
                 int state = Sensoray.S2226.TestDeviceRemoval(m_hdev);
                 if (state==1)
                 {
@@ -197,6 +196,7 @@ namespace app_2226_csharpwpf
                     Sensoray.S2226.CloseBoard(m_hdev);
                     DestroyWindow(hwnd);
 					GC.Collect();
+                    return IntPtr.Zero;
                 }//end if
                 state = Sensoray.S2226.TestDecodeDone(m_hdev);
                 if (state == 1)
@@ -238,14 +238,14 @@ namespace app_2226_csharpwpf
 
   // This is two-pass enumeration. The first call, with room for one entry, returns the device
   // count in i; the array is then resized to i and the call repeated to fill in every entry. A
-  // negative result or a count of 0 closes the window.
+  // negative result or a count of 0 ends the program.
   S2226_DEVICE_INFO[] devinfo = new S2226_DEVICE_INFO[1];
          i = 1;
   result = Sensoray.S2226.Enumerate(ref i, devinfo);
 if((result < 0) || (i == 0)) { 
        
      MessageBox.Show("No Devices Found");
-     Close();
+     Application.Current.Shutdown();
     return;
   }//end if
 
@@ -273,6 +273,8 @@ if((result < 0) || (i == 0)) {
             {
                 m_devid = 0;
                 // Board 0 is always opened first, whatever board list order enumeration returned.
+                // The selection above has already opened it, so that handle is closed first.
+                Sensoray.S2226.CloseBoard(m_hdev);
                 m_hdev = Sensoray.S2226.OpenBoard(m_devid);
             }
             catch (Exception e)

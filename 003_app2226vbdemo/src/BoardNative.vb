@@ -284,7 +284,7 @@ Module BoardNative
     End Structure
 
     ' sets both image and raw_image. returns JPEG compressed captured image
-    Declare Function S2226_SnapshotRaw Lib "mid2226_x64.dll" Alias "S2226_SnapshotToMem" (ByRef image As Byte, ByVal size As Integer, ByRef raw_image As IMAGE_RAW_T, ByVal freezetime As Integer, ByVal wait As Integer, ByVal devid As Integer) As Integer
+    Declare Function S2226_SnapshotRaw Lib "mid2226_x64.dll" (ByRef image As Byte, ByVal size As Integer, ByRef raw_image As IMAGE_RAW_T, ByVal freezetime As Integer, ByVal wait As Integer, ByVal devid As Integer) As Integer
 
     Public Const FPGAVER_FIX_SCALEDCOMPOSITE As Integer = 45
 

@@ -18,7 +18,7 @@ Public Class DialogAudio
             ' Turn on/off AGC
             res = BoardNative.S2226_SetAudioAgc(chkAGC.Checked, chkAGC.Checked, m_sldrAudioIn.Value, m_sldrAudioIn.Value, m_hdev)
             ' Set Balanced on ADC port pairs (2 and 3 or 0 and 1) for audio
-            res = BoardNative.S2226_SetAudioBalanced(chkBalanced.Checked, 0)
+            res = BoardNative.S2226_SetAudioBalanced(chkBalanced.Checked, m_hdev)
             '#endregion
             '#region "Audio Output Volume/Mute/High Power"
             ' Volume range is 0 (loudest) to 128 (AUDIO_MUTE) for -64 dB attenuation
@@ -97,8 +97,8 @@ Public Class DialogAudio
         Me.m_sldrHPOut.SetRange(0, 9)
         ' DSP Volume range is 0 to 118
         Me.m_sldrAudioIn.SetRange(0, 118)
-        ' DSP Volume range is 0 (max) to 127 (mute)
-        Me.m_sldrDAC.SetRange(0, 127)
+        ' DSP Volume range is 0 (max) to 128 (mute)
+        Me.m_sldrDAC.SetRange(0, 128)
 
         ' A board value outside the slider ranges set above will throw when assigned below.
         Dim Line_In As Integer

@@ -288,6 +288,34 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub AudioConfigShowsAMutedOutputAndSetsTheBoardItIsGiven()
+        BoardNative.S2226_SetAudioOutputVol(128, 0) ' mute
+        Dim shown As DialogAudio = Nothing
+        Answer(Sub() form.menuAudioConfig.PerformClick(), Sub(dialog)
+                                                              shown = CType(dialog, DialogAudio)
+                                                              shown.Cancel_Button.PerformClick()
+                                                          End Sub)
+        Assert.Equal(128, shown.m_sldrDAC.Value)
+        Assert.Equal("-64.0 dB", shown.txtDacGain.Text)
+
+        Environment.SetEnvironmentVariable("MID2226_BOARDS", "2")
+        Dim second As New DialogAudio With {.m_hdev = BoardNative.S2226_OpenBoard(1)}
+        Try
+            Answer(Sub() second.ShowDialog(), Sub(dialog)
+                                                  second.chkBalanced.Checked = True
+                                                  second.OK_Button.PerformClick()
+                                              End Sub)
+            Dim balanced As Boolean
+            BoardNative.S2226_GetAudioBalanced(balanced, second.m_hdev)
+            Assert.True(balanced)
+            BoardNative.S2226_GetAudioBalanced(balanced, 0)
+            Assert.False(balanced)
+        Finally
+            BoardNative.S2226_CloseBoard(second.m_hdev)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AudioMeterShowsTheBoardsLevels()
         form.btnLaunchAudio.PerformClick()
         Dim meter As FormAudioMeter = Application.OpenForms.OfType(Of FormAudioMeter)().Single()

@@ -205,7 +205,7 @@ namespace Sensoray
         public static extern int SetMergeMethod(MID2226_FIELDALG merge, int unused_zero, int devid);
         [DllImport(Dll, EntryPoint = "S2226_SnapshotToFile")]
         public static extern int SnapshotToFile(string filename, int filetype, int freezetime, int wait, int qual, int unused_zero, int devid);
-        [DllImport(Dll, EntryPoint = "S2226_SnapshotToMem")]
+        [DllImport(Dll, EntryPoint = "S2226_SnapshotRaw")]
         public static extern int SnapshotRaw(byte[] image, int size, out image_raw_t raw_image, int freezetime, int wait, int devid);
 
         [DllImport(Dll, EntryPoint = "S2226_GetFirmwareVersions")]

@@ -722,7 +722,7 @@ int S2226_SnapshotToFile(const char *filename, int filetype, int freezetime, int
 
 /* fills image with a .bmp of the current picture, never past size, and the raw planes with the
  * two fields of a UYVY frame of the raw preview size; returns the bytes written to image */
-int S2226_SnapshotToMem(unsigned char *image, int size, IMAGE_RAW_T *raw, int freezetime, int wait, int devid)
+int S2226_SnapshotRaw(unsigned char *image, int size, IMAGE_RAW_T *raw, int freezetime, int wait, int devid)
 {
     (void)freezetime; (void)wait;
     BOARD(b, devid);
