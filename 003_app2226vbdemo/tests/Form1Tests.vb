@@ -267,6 +267,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub AudioConfigKeepsItsSettingsOnTheBoard()
+        BoardNative.S2226_SetAudioOutputVol(128, 0) ' mute
         Answer(Sub() form.menuAudioConfig.PerformClick(), Sub(dialog)
                                                               Dim audio As DialogAudio = CType(dialog, DialogAudio)
                                                               audio.m_sldrAudioIn.Value = 40
@@ -285,19 +286,12 @@ Public Class Form1Tests
         Assert.True(shown.chkBalanced.Checked)
         Assert.True(shown.radioLine2.Checked)
         Assert.Equal(5, shown.m_sldrHPOut.Value)
+        Assert.Equal(128, shown.m_sldrDAC.Value)
+        Assert.Equal("-64.0 dB", shown.txtDacGain.Text)
     End Sub
 
     <Fact>
-    Public Sub AudioConfigShowsAMutedOutputAndSetsTheBoardItIsGiven()
-        BoardNative.S2226_SetAudioOutputVol(128, 0) ' mute
-        Dim shown As DialogAudio = Nothing
-        Answer(Sub() form.menuAudioConfig.PerformClick(), Sub(dialog)
-                                                              shown = CType(dialog, DialogAudio)
-                                                              shown.Cancel_Button.PerformClick()
-                                                          End Sub)
-        Assert.Equal(128, shown.m_sldrDAC.Value)
-        Assert.Equal("-64.0 dB", shown.txtDacGain.Text)
-
+    Public Sub AudioConfigSetsTheBoardItIsGiven()
         Environment.SetEnvironmentVariable("MID2226_BOARDS", "2")
         Dim second As New DialogAudio With {.m_hdev = BoardNative.S2226_OpenBoard(1)}
         Try
