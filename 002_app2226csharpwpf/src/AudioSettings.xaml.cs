@@ -76,11 +76,10 @@ namespace app_2226_csharpwpf
             lblVolume.Content = string.Format("{0:0.0} dB", (-iValue / 2.0));
 
             S2226.GetAudioRoute(ref iValue, m_hdev);
-            int mode3 = iValue;
 
             // Route codes 0 to 3 match the radio buttons in order; any other code leaves all four
             // unchecked.
-            switch (mode3)
+            switch (iValue)
             {
                 case 0:
                     rbLine1.IsChecked = true;
@@ -195,13 +194,13 @@ namespace app_2226_csharpwpf
         {
             // Keeps the label in step with the half-decibel scale used on load, e.g. 37 shows 18.5
             // dB.
-            double gain = (double)sldGain.Value * 0.5;
+            double gain = sldGain.Value * 0.5;
             lblGain.Content = string.Format("{0:0.0} dB", gain);
         }
 
         private void sldVolume_ValueChanged(object sender, RoutedPropertyChangedEventArgs<double> e)
         {
-            double volume = (double)sldVolume.Value * -0.5;
+            double volume = sldVolume.Value * -0.5;
             lblVolume.Content = string.Format("{0:0.0} dB", volume);
         }
 

@@ -132,11 +132,11 @@ namespace app_2226_csharpwpf
            // Files are numbered from G_count, which btnStartStream_Click resets to 0. A new run
            // therefore overwrites capture_0.bmp, capture_1.bmp and so on in the same folder. With
            // G_folder "C:\x" and G_count 5, the path is C:\x\capture_5.bmp.
-           string fileName3 = string.Format("{0}\\capture_{1}.bmp", G_folder, G_count);
+           string fileName = string.Format("{0}\\capture_{1}.bmp", G_folder, G_count);
            // This is set before save_rgb returns, so the timer can show the name of a file whose
            // write has not finished yet.
-           G_lastsaved = fileName3;
-           Sensoray.S2226.save_rgb(fileName3, rgb, Window1.G_width, Window1.G_height);
+           G_lastsaved = fileName;
+           Sensoray.S2226.save_rgb(fileName, rgb, Window1.G_width, Window1.G_height);
 		   GC.KeepAlive(m_handler);
             G_count++;
           
@@ -205,23 +205,22 @@ namespace app_2226_csharpwpf
                     UpdateControlState(STATE_IDLE);
                 }//end if
             }//end if 
-            else if (msg == (int)WM_DEVICEERROR )
+            else if (msg == WM_DEVICEERROR )
             {
-              // Only error notifications whose wParam is 0x5141 are decoded into a message; other
-              // error codes are ignored.
-              if((int)wParam == 0x5141) {
-                ushort[] errorx = new ushort[6];
+              // Only general errors are decoded into a message; other error codes are ignored.
+              if((MID2226_ERRORS)(int)wParam == MID2226_ERRORS.MID2226_ERROR_GENERAL) {
+                ushort[] regs = new ushort[6];
                 string errstr;
 
-                Sensoray.S2226.GetErrorRegisters(6,errorx, m_hdev);
+                Sensoray.S2226.GetErrorRegisters(6,regs, m_hdev);
               
                 // Six registers are read. The last two are shown only when either is nonzero,
                 // otherwise four are shown.
-                if((errorx[4] != 0) || (errorx[5] !=0)){
-                    errstr = String.Format("Error 0x{0:X4}, 0x{1:X4}, 0x{2:X4}, 0x{3:X4}, 0x{4:X4}, 0x{5:X4}\n", errorx[0], errorx[1], errorx[2], errorx[3], errorx[4], errorx[5]);
+                if((regs[4] != 0) || (regs[5] !=0)){
+                    errstr = String.Format("Error 0x{0:X4}, 0x{1:X4}, 0x{2:X4}, 0x{3:X4}, 0x{4:X4}, 0x{5:X4}\n", regs[0], regs[1], regs[2], regs[3], regs[4], regs[5]);
                 }//end if
                 else {
-                    errstr = String.Format("Error 0x{0:X4}, 0x{1:X4}, 0x{2:X4}, 0x{3:X4}\n", errorx[0], errorx[1], errorx[2], errorx[3]);
+                    errstr = String.Format("Error 0x{0:X4}, 0x{1:X4}, 0x{2:X4}, 0x{3:X4}\n", regs[0], regs[1], regs[2], regs[3]);
                 }//end else
                 MessageBox.Show(errstr);
               }//end if 
@@ -233,34 +232,34 @@ namespace app_2226_csharpwpf
         void setup()
         {
             int result;
-			int i = -1;    
+			int dev_cnt = -1;    
 
 
   // This is two-pass enumeration. The first call, with room for one entry, returns the device
-  // count in i; the array is then resized to i and the call repeated to fill in every entry. A
-  // negative result or a count of 0 ends the program.
+  // count in dev_cnt; the array is then resized to dev_cnt and the call repeated to fill in
+  // every entry. A negative result or a count of 0 ends the program.
   S2226_DEVICE_INFO[] devinfo = new S2226_DEVICE_INFO[1];
-         i = 1;
-  result = Sensoray.S2226.Enumerate(ref i, devinfo);
-if((result < 0) || (i == 0)) { 
+         dev_cnt = 1;
+  result = Sensoray.S2226.Enumerate(ref dev_cnt, devinfo);
+if((result < 0) || (dev_cnt == 0)) { 
        
      MessageBox.Show("No Devices Found");
      Application.Current.Shutdown();
     return;
   }//end if
 
-  devinfo = new S2226_DEVICE_INFO[i];
+  devinfo = new S2226_DEVICE_INFO[dev_cnt];
 
   // return attributed information on devices 
 
-  result = Sensoray.S2226.Enumerate( ref i, devinfo);
+  result = Sensoray.S2226.Enumerate( ref dev_cnt, devinfo);
 
    // The board list is filled only when the second enumeration returns 0, yet index 0 is selected
    // regardless. Selecting it raises cmbBoard_SelectionChanged, which closes m_hdev and reopens it
    // before OpenBoard below runs.
    if(result == 0) { 
       int j = 0; 
-     for( j=0; j < i; j++){
+     for( j=0; j < dev_cnt; j++){
        cmbBoard.Items.Add( string.Format("{0}:{1}", devinfo[j].boardNum, devinfo[j].serialNumber.serial_number));
    }//end for( )
    }//end if(result)
@@ -329,379 +328,379 @@ if((result < 0) || (i == 0)) {
             // Populate the list of available inputs
             //
 
-            int i1 = 0; 
+            int index = 0; 
             // COMPOSITE0
-            app_inputs[i1].desc="Composite0(NTSC)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_COMPOSITE_0;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false;
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            app_inputs[index].desc="Composite0(NTSC)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_COMPOSITE_0;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false;
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
             // Entries in each pair differ only by bPAL or bReducedClock. The flags are what choose
             // the video system and clock in cmbInput_SelectionChanged.
-            i1++; 
-            app_inputs[i1].desc="Composite0(PAL)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_COMPOSITE_0;
-            app_inputs[i1].bPAL= true;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="Composite0(PAL)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_COMPOSITE_0;
+            app_inputs[index].bPAL= true;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
             // SVIDEO0
-            i1++; 
-            app_inputs[i1].desc="SVideo0(NTSC)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SVIDEO_0;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false;
-            app_inputs[i1].bAdapter=true;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SVideo0(NTSC)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SVIDEO_0;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false;
+            app_inputs[index].bAdapter=true;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
 
-            i1++;
-            app_inputs[i1].desc="SVideo0(pal)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SVIDEO_0;
-            app_inputs[i1].bPAL= true;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=true;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++;
+            app_inputs[index].desc="SVideo0(pal)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SVIDEO_0;
+            app_inputs[index].bPAL= true;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=true;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
-            i1++;
-            app_inputs[i1].desc="Composite1(NTSC)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_COMPOSITE_1;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false;
-            app_inputs[i1].bAdapter=true;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++;
+            app_inputs[index].desc="Composite1(NTSC)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_COMPOSITE_1;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false;
+            app_inputs[index].bAdapter=true;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
 
-            i1++; 
-            app_inputs[i1].desc="Composite1(PAL)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_COMPOSITE_1;
-            app_inputs[i1].bPAL= true;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=true;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="Composite1(PAL)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_COMPOSITE_1;
+            app_inputs[index].bPAL= true;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=true;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
             // SVIDEO1
-            i1++; 
-            app_inputs[i1].desc="SVideo1(NTSC)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SVIDEO_1;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false;
-            app_inputs[i1].bAdapter=true;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SVideo1(NTSC)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SVIDEO_1;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false;
+            app_inputs[index].bAdapter=true;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SVideo1(pal)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SVIDEO_1;
-            app_inputs[i1].bPAL= true;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=true;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SVideo1(pal)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SVIDEO_1;
+            app_inputs[index].bPAL= true;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=true;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
             // Test Inputs
             //      SD_COLORBAR 
-            i1++; 
-            app_inputs[i1].desc="SD Colorbars(NTSC)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SD_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=true;
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SD Colorbars(NTSC)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SD_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=true;
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SD Colorbars(PAL)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SD_COLORBARS;
-            app_inputs[i1].bPAL= true;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=true; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SD Colorbars(PAL)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SD_COLORBARS;
+            app_inputs[index].bPAL= true;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=true; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
             // Other Colorbars
-            i1++; 
-            app_inputs[i1].desc="720P Colorbars(60Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_720P_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=true; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="720P Colorbars(60Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_720P_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=true; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="720P Colorbars(59.94Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_720P_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=true ;
-            app_inputs[i1].bTest=true;
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="720P Colorbars(59.94Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_720P_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=true ;
+            app_inputs[index].bTest=true;
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="720P Colorbars(50Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_720P_COLORBARS;
-            app_inputs[i1].bPAL= true;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=true; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="720P Colorbars(50Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_720P_COLORBARS;
+            app_inputs[index].bPAL= true;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=true; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="720P(24Hz) Colorbars" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_720P24_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=true; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="720P(24Hz) Colorbars" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_720P24_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=true; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="720P(23.98Hz) Colorbars" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_720P24_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=true ;
-            app_inputs[i1].bTest=true; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="720P(23.98Hz) Colorbars" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_720P24_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=true ;
+            app_inputs[index].bTest=true; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="1080I Colorbars(60Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_1080I_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=true;
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="1080I Colorbars(60Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_1080I_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=true;
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="1080I Colorbars(59.94Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_1080I_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=true ;
-            app_inputs[i1].bTest=true;
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="1080I Colorbars(59.94Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_1080I_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=true ;
+            app_inputs[index].bTest=true;
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="1080I Colorbars(50Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_1080I_COLORBARS;
-            app_inputs[i1].bPAL= true;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=true; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=false;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="1080I Colorbars(50Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_1080I_COLORBARS;
+            app_inputs[index].bPAL= true;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=true; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=false;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="1080P(30Hz) Colorbars" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_1080P30_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=true; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="1080P(30Hz) Colorbars" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_1080P30_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=true; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="1080P(29.97Hz) Colorbars" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_1080P30_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=true ;
-            app_inputs[i1].bTest=true; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="1080P(29.97Hz) Colorbars" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_1080P30_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=true ;
+            app_inputs[index].bTest=true; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="1080P(24Hz) Colorbars" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_1080P24_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=true; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="1080P(24Hz) Colorbars" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_1080P24_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=true; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="1080P(23.98Hz) Colorbars" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_1080P24_COLORBARS;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=true ;
-            app_inputs[i1].bTest=true; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="1080P(23.98Hz) Colorbars" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_1080P24_COLORBARS;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=true ;
+            app_inputs[index].bTest=true; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
 
             // 
             // Dual standard (SD/HD) SDI Input
             // NOTE: that "SDI" is available only on 2226S. 
-            i1++;
-            app_inputs[i1].desc="SDI SD(NTSC)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_SD;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++;
+            app_inputs[index].desc="SDI SD(NTSC)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_SD;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++;
-            app_inputs[i1].desc="SDI SD(PAL)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_SD;
-            app_inputs[i1].bPAL= true;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false;
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++;
+            app_inputs[index].desc="SDI SD(PAL)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_SD;
+            app_inputs[index].bPAL= true;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false;
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 720P(60Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_720P;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 720P(60Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_720P;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 720P(59.94Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_720P;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=true ;
-            app_inputs[i1].bTest=false;
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 720P(59.94Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_720P;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=true ;
+            app_inputs[index].bTest=false;
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 720P(50Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_720P;
-            app_inputs[i1].bPAL= true;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 720P(50Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_720P;
+            app_inputs[index].bPAL= true;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 1080I(60Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_1080I;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 1080I(60Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_1080I;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 1080I(59.94Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_1080I;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=true ;
-            app_inputs[i1].bTest=false;
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 1080I(59.94Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_1080I;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=true ;
+            app_inputs[index].bTest=false;
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 1080I(50Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_1080I;
-            app_inputs[i1].bPAL= true;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 1080I(50Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_1080I;
+            app_inputs[index].bPAL= true;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 1080P(30Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_1080P30;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 1080P(30Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_1080P30;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 1080P(29.97Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_1080P30;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=true ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 1080P(29.97Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_1080P30;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=true ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 1080P(24Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_1080P24;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 1080P(24Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_1080P24;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 1080P(23.98Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_1080P24;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=true ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 1080P(23.98Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_1080P24;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=true ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 720P(24Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_720P24;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=false ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 720P(24Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_720P24;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=false ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
-            i1++; 
-            app_inputs[i1].desc="SDI 720P(23.98Hz)" ;
-            app_inputs[i1].input=MID2226_INPUT.MID2226_INPUT_SDI_720P24;
-            app_inputs[i1].bPAL= false;
-            app_inputs[i1].bReducedClock=true ;
-            app_inputs[i1].bTest=false; 
-            app_inputs[i1].bAdapter=false;
-            app_inputs[i1].b2226S=true;
-            app_inputs[i1].id=i1;
+            index++; 
+            app_inputs[index].desc="SDI 720P(23.98Hz)" ;
+            app_inputs[index].input=MID2226_INPUT.MID2226_INPUT_SDI_720P24;
+            app_inputs[index].bPAL= false;
+            app_inputs[index].bReducedClock=true ;
+            app_inputs[index].bTest=false; 
+            app_inputs[index].bAdapter=false;
+            app_inputs[index].b2226S=true;
+            app_inputs[index].id=index;
 
             // Each entry's flags decide whether it is listed: colorbars need the Colorbars box,
             // adapter inputs need the adapter box, and the rest are filtered by the S model box.
@@ -951,32 +950,30 @@ if((result < 0) || (i == 0)) {
             sldSaturation.Value = 64;
             sldBrightness.Value = 128;
             sldHue.Value = 0;
-            // The first argument picks the level: 1 contrast, 2 brightness, 4 saturation, 8 hue,
-            // as used by the slider handlers.
-            Sensoray.S2226.SetLevels(2, (int)sldBrightness.Value, m_hdev);
-            Sensoray.S2226.SetLevels(1, (int)sldContrast.Value, m_hdev);
-            Sensoray.S2226.SetLevels(8, (int)sldHue.Value, m_hdev);
-            Sensoray.S2226.SetLevels(4, (int)sldSaturation.Value, m_hdev);
+            Sensoray.S2226.SetLevels(MID2226_COLOR_COMPONENT.MID2226_COLOR_BRIGHTNESS, (int)sldBrightness.Value, m_hdev);
+            Sensoray.S2226.SetLevels(MID2226_COLOR_COMPONENT.MID2226_COLOR_CONTRAST, (int)sldContrast.Value, m_hdev);
+            Sensoray.S2226.SetLevels(MID2226_COLOR_COMPONENT.MID2226_COLOR_HUE, (int)sldHue.Value, m_hdev);
+            Sensoray.S2226.SetLevels(MID2226_COLOR_COMPONENT.MID2226_COLOR_SATURATION, (int)sldSaturation.Value, m_hdev);
         }//end btnDefaultLevels()
 
         private void sldHue_ValueChanged(object sender, RoutedPropertyChangedEventArgs<double> e)
         {
-            Sensoray.S2226.SetLevels(8, (int)sldHue.Value, m_hdev);
+            Sensoray.S2226.SetLevels(MID2226_COLOR_COMPONENT.MID2226_COLOR_HUE, (int)sldHue.Value, m_hdev);
         }//end sldHue_ValueChanged
 
         private void sldSaturation_ValueChanged(object sender, RoutedPropertyChangedEventArgs<double> e)
         {
-            Sensoray.S2226.SetLevels(4, (int)sldSaturation.Value, m_hdev);
+            Sensoray.S2226.SetLevels(MID2226_COLOR_COMPONENT.MID2226_COLOR_SATURATION, (int)sldSaturation.Value, m_hdev);
         }//end sldSaturation_ValueChanged
 
         private void sldContrast_ValueChanged(object sender, RoutedPropertyChangedEventArgs<double> e)
         {
-            Sensoray.S2226.SetLevels(1, (int)sldContrast.Value, m_hdev);
+            Sensoray.S2226.SetLevels(MID2226_COLOR_COMPONENT.MID2226_COLOR_CONTRAST, (int)sldContrast.Value, m_hdev);
         }//end sldContrast_ValueChanged
 
         private void sldBrightness_ValueChanged(object sender, RoutedPropertyChangedEventArgs<double> e)
         {
-            Sensoray.S2226.SetLevels(2, (int)sldBrightness.Value, m_hdev);
+            Sensoray.S2226.SetLevels(MID2226_COLOR_COMPONENT.MID2226_COLOR_BRIGHTNESS, (int)sldBrightness.Value, m_hdev);
         }//end sldBrightness_ValueChanged
 
         /// <summary>
@@ -1161,15 +1158,15 @@ if((result < 0) || (i == 0)) {
         {
 
             OVERLAY_TEXT_T text;
-            // 7 is passed as the index for both the logo and the text overlay. Layer 0 holds the
-            // logo and layer 1 holds the text; OverlayDel uses the same numbers.
-            int idx = 7;
+            // Both overlays go to the same regions (mask 7). Index 0 holds the logo and index 1
+            // holds the text; OverlayDel uses the same numbers.
+            int regionmask = 7;
             if (evalNullableBool(cbLogo.IsChecked))
             {
                 // This is a relative path, so the logo is looked up from the process working
                 // directory.
                 String fileBmp = "Logo.bmp";
-                Sensoray.S2226.OverlayImageIdx(0, (int)sldBitmapX.Value, (int)sldBitmapY.Value, fileBmp, idx, m_hdev);
+                Sensoray.S2226.OverlayImageIdx(0, (int)sldBitmapX.Value, (int)sldBitmapY.Value, fileBmp, regionmask, m_hdev);
             }
             else
             {
@@ -1180,7 +1177,7 @@ if((result < 0) || (i == 0)) {
                 if (evalNullableBool(cbTransparent.IsChecked))
                 {
                     text.backcolor = 0;
-                    text.txtcolor = 263172;
+                    text.txtcolor = 0x040404;
                 }//end if
                 else
                 {
@@ -1192,7 +1189,7 @@ if((result < 0) || (i == 0)) {
                 text.text = txtOverlay.Text;
                 String windir = Environment.GetEnvironmentVariable("windir");
                 text.fontfile = windir + "\\fonts\\arial.ttf";
-                Sensoray.S2226.OverlayTextIdx(1, (int)sldOvlyX.Value, (int)sldOvlyY.Value, ref text, 7, m_hdev);
+                Sensoray.S2226.OverlayTextIdx(1, (int)sldOvlyX.Value, (int)sldOvlyY.Value, ref text, regionmask, m_hdev);
             }
             else
             {

@@ -156,8 +156,6 @@ namespace Sensoray
 
         [DllImport(Dll, EntryPoint = "S2226_SetLevels")]
         public static extern int SetLevels(MID2226_COLOR_COMPONENT param, int value, int devid);
-        [DllImport(Dll, EntryPoint = "S2226_SetLevels")]
-        public static extern int SetLevels(int param, int value, int devid);
         [DllImport(Dll, EntryPoint = "S2226_SetBitrate")]
         public static extern int SetBitrate(uint bitrate, int devid);
         [DllImport(Dll, EntryPoint = "S2226_SetVidSys")]
