@@ -1092,7 +1092,7 @@ namespace app_2226_csharpwpf
         private void btnUpdate_Click(object sender, RoutedEventArgs e)
         {
             // Update Overlays
-            int effect = 7;
+            int regionmask = 7;
 
             // BITMAP
             if (evalNullableBool(cbLogo.IsChecked) == true)
@@ -1105,7 +1105,7 @@ namespace app_2226_csharpwpf
                 strFile = "Logo.bmp";
 
                 // Note when specify index the list is only edited not the actual video output
-                S2226.OverlayImageIdx(0, (int)sldBitmapX.Value, (int)sldBitmapY.Value, strFile, effect,m_hdev);
+                S2226.OverlayImageIdx(0, (int)sldBitmapX.Value, (int)sldBitmapY.Value, strFile, regionmask,m_hdev);
             }
             else
             {
@@ -1138,7 +1138,7 @@ namespace app_2226_csharpwpf
                 // taken from the system fonts folder.
                 text_ovly.fontfile = path + "\\fonts\\arial.ttf";
 
-                S2226.OverlayTextIdx(1, (int)sldOvlyX.Value, (int)sldOvlyY.Value, ref text_ovly,effect,m_hdev);
+                S2226.OverlayTextIdx(1, (int)sldOvlyX.Value, (int)sldOvlyY.Value, ref text_ovly,regionmask,m_hdev);
             }
             else
             {
@@ -1426,12 +1426,12 @@ namespace app_2226_csharpwpf
             // The buffer holds 2,000,000 bytes and that same size is passed in; only the first
             // 3000 bytes are printed, 150 per line.
             byte[] image_data = new byte[2000000];
-            string strBytesull = "";
+            string strBytes = "";
 
             int bytes_ret;
             image_raw_t image;
             bytes_ret = S2226.SnapshotRaw(image_data, 2000000, out image, 10, 1, m_hdev);
-            strBytesull = strBytesull + bytes_ret.ToString() + "\n";
+            strBytes = strBytes + bytes_ret.ToString() + "\n";
             for (int i = 0; i < 3000; i += 150)
             {
                 for (int j = 0; j < 150; j++)
@@ -1440,18 +1440,18 @@ namespace app_2226_csharpwpf
                     {
                         break;
                     }
-                    strBytesull += string.Format("{0:x} ", image_data[i + j]);
+                    strBytes += string.Format("{0:x} ", image_data[i + j]);
                 }
-                strBytesull += "\n";
+                strBytes += "\n";
             }
-            MessageBox.Show(strBytesull);
+            MessageBox.Show(strBytes);
 
 
             MessageBox.Show("size0: " + image.size0.ToString() + " size1: " + image.size1.ToString());
 
             // test copy marshalling
             System.Runtime.InteropServices.Marshal.Copy(image.f0, image_data, 0, image.size0);
-            strBytesull = "";
+            strBytes = "";
             for (int i = 0; i < 3000; i += 150)
             {
                 for (int j = 0; j < 150; j++)
@@ -1460,14 +1460,14 @@ namespace app_2226_csharpwpf
                     {
                         break;
                     }
-                    strBytesull += string.Format("{0:x} ", image_data[i + j]);
+                    strBytes += string.Format("{0:x} ", image_data[i + j]);
                 }
-                strBytesull += "\n";
+                strBytes += "\n";
             }
-            MessageBox.Show(strBytesull);
+            MessageBox.Show(strBytes);
 
             System.Runtime.InteropServices.Marshal.Copy(image.f1, image_data, 0, image.size1);
-            strBytesull = "";
+            strBytes = "";
             for (int i = 0; i < 3000; i += 150)
             {
                 for (int j = 0; j < 150; j++)
@@ -1476,11 +1476,11 @@ namespace app_2226_csharpwpf
                     {
                         break;
                     }
-                    strBytesull += string.Format("{0:x} ", image_data[i + j]);
+                    strBytes += string.Format("{0:x} ", image_data[i + j]);
                 }
-                strBytesull += "\n";
+                strBytes += "\n";
             }
-            MessageBox.Show(strBytesull);
+            MessageBox.Show(strBytes);
         }
 
     }
