@@ -384,7 +384,7 @@ Module BoardNative
     Declare Function S2226_GetAudioMtrLevel Lib "mid2226_x64.dll" (ByRef audl As Integer, ByRef audr As Integer, ByVal devid As Integer) As Integer
 
     Declare Function S2226_GetAudioMtr_dB Lib "mid2226_x64.dll" (ByRef db_l As Integer, ByRef db_r As Integer, ByVal devid As Integer) As Integer
-    Declare Function S2226_GetAudioMtrHold Lib "mid2226_x64.dll" (ByRef hld_l As Integer, ByRef hld_r As Integer, ByRef p2 As Integer, ByRef p3 As Integer, ByVal devid As Integer) As Integer
+    Declare Function S2226_GetAudioMtrHold Lib "mid2226_x64.dll" (ByRef hld_l As Integer, ByRef hld_r As Integer, ByRef clip_l As Integer, ByRef clip_r As Integer, ByVal devid As Integer) As Integer
 
     Declare Function S2226_GetDebugStats Lib "mid2226_x64.dll" (ByRef s1 As Integer, ByRef s2 As Integer, ByRef s3 As Integer, ByRef s4 As Integer, ByVal devid As Integer) As Integer
     Declare Function S2226_CheckInput Lib "mid2226_x64.dll" (ByRef ilst As Integer, ByVal devid As Integer) As Integer
@@ -405,9 +405,9 @@ Module BoardNative
     Declare Function vb_helper_init_socket_recv Lib "mid2226_x64.dll" (ByVal ip As Integer, ByVal port As Integer, ByRef s As Integer, ByRef addr As IntPtr) As Integer
 
     ''' <summary>
-    ''' The array is passed as a bare pointer, so tolen must not exceed data.Length.
+    ''' The array is passed as a bare pointer, so len must not exceed data.Length.
     ''' </summary>
-    Declare Function vb_helper_sendto Lib "mid2226_x64.dll" (ByVal s As Integer, ByVal data As Byte(), ByVal tolen As Integer, ByVal flags As Integer, ByVal p4 As IntPtr) As Integer
+    Declare Function vb_helper_sendto Lib "mid2226_x64.dll" (ByVal s As Integer, ByVal data As Byte(), ByVal len As Integer, ByVal flags As Integer, ByVal addr As IntPtr) As Integer
     ''' <summary>
     ''' The byte array is pinned and written in place. len must not exceed data.Length.
     ''' </summary>

@@ -4,7 +4,7 @@ Imports System.Net
 Imports System.Net.Sockets
 
 ''' <summary>
-''' The jobs of 003's Form1 against the board stand-in, one board attached.
+''' What 003's Form1 does, against the board stand-in, one board attached.
 ''' </summary>
 Public Class Form1Tests
     Implements IDisposable

@@ -844,7 +844,7 @@ int S2226_GetAudioMtr_dB(int *db_l, int *db_r, int devid)
 }
 
 /* the held peak: kept for the hold time (index 0 none, 1 to 6 seconds, 7 never) unless released */
-int S2226_GetAudioMtrHold(int *hld_l, int *hld_r, int *p2, int *p3, int devid)
+int S2226_GetAudioMtrHold(int *hld_l, int *hld_r, int *clip_l, int *clip_r, int devid)
 {
     BOARD(b, devid);
     double t = now_s();
@@ -858,7 +858,7 @@ int S2226_GetAudioMtrHold(int *hld_l, int *hld_r, int *p2, int *p3, int devid)
         }
         *out[ch] = (int)b->mtr_peak[ch];
     }
-    *p2 = *p3 = b->mtr_test == 2;
+    *clip_l = *clip_r = b->mtr_test == 2;
     return 0;
 }
 
@@ -899,9 +899,9 @@ static int open_socket(int ip, int port, int *s, struct sockaddr_in **addr, int 
 int vb_helper_init_socket_send(int ip, int port, int *s, struct sockaddr_in **addr) { return open_socket(ip, port, s, addr, 0); }
 int vb_helper_init_socket_recv(int ip, int port, int *s, struct sockaddr_in **addr) { return open_socket(ip, port, s, addr, 1); }
 
-int vb_helper_sendto(int s, const unsigned char *data, int tolen, int flags, struct sockaddr_in *to)
+int vb_helper_sendto(int s, const unsigned char *data, int len, int flags, struct sockaddr_in *addr)
 {
-    return (int)sendto(s, data, tolen, flags, (struct sockaddr *)to, sizeof *to);
+    return (int)sendto(s, data, len, flags, (struct sockaddr *)addr, sizeof *addr);
 }
 
 int vb_helper_recv(int s, unsigned char *data, int len, int flags)

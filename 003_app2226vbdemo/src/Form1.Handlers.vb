@@ -1,6 +1,3 @@
-Imports System.Security.Cryptography
-
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
@@ -353,11 +350,11 @@ Partial Public Class Form1
         If String.Compare(txtRecFilename.Text, txtDecodeFilename.Text) = 0 Then
             Select Case m_input
                 Case MID2226_INPUT.COMPOSITE_0, MID2226_INPUT.COMPOSITE_1, MID2226_INPUT.SVIDEO_0, MID2226_INPUT.SVIDEO_1, MID2226_INPUT.SD_COLORBARS, MID2226_INPUT.SDI_SD
-                    m_cmbDecodeType.SelectedIndex = If(m_vidsys = MID2226_VIDSYS.MID2226_VIDSYS_PAL, 1, 0)
+                    m_cmbDecodeType.SelectedIndex = If(m_vidsys = MID2226_VIDSYS.MID2226_VIDSYS_PAL, MID2226_DECODE_TYPE.MID2226_DECODE_576I, MID2226_DECODE_TYPE.MID2226_DECODE_480I)
                 Case MID2226_INPUT.COLORBARS_720P, MID2226_INPUT.SDI_720P
-                    m_cmbDecodeType.SelectedIndex = If(m_vidsys = MID2226_VIDSYS.MID2226_VIDSYS_PAL, 2, If(m_bReducedClock, 3, 4))
+                    m_cmbDecodeType.SelectedIndex = If(m_vidsys = MID2226_VIDSYS.MID2226_VIDSYS_PAL, MID2226_DECODE_TYPE.MID2226_DECODE_720P_50, If(m_bReducedClock, MID2226_DECODE_TYPE.MID2226_DECODE_720P_5994, MID2226_DECODE_TYPE.MID2226_DECODE_720P_60))
                 Case MID2226_INPUT.COLORBARS_1080I, MID2226_INPUT.SDI_1080I
-                    m_cmbDecodeType.SelectedIndex = If(m_vidsys = MID2226_VIDSYS.MID2226_VIDSYS_PAL, 5, If(m_bReducedClock, 6, 7))
+                    m_cmbDecodeType.SelectedIndex = If(m_vidsys = MID2226_VIDSYS.MID2226_VIDSYS_PAL, MID2226_DECODE_TYPE.MID2226_DECODE_1080I_50, If(m_bReducedClock, MID2226_DECODE_TYPE.MID2226_DECODE_1080I_5994, MID2226_DECODE_TYPE.MID2226_DECODE_1080I_60))
             End Select
         End If
         UpdateControlState(STATE_RECORD)
@@ -527,11 +524,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
-        Dim effect As Integer = 7
+        Dim regionmask As Integer = MID2226_REGION_MONITOR Or MID2226_REGION_MPEG Or MID2226_REGION_STILL
 
         ' Note when specify index the list is only edited not the actual video output
         If chkLogo.Checked Then
-            S2226_OverlayImageIdx(0, m_sldrBitmapX.Value, m_sldrBitmapY.Value, "Logo.bmp", effect, m_hdev)
+            S2226_OverlayImageIdx(0, m_sldrBitmapX.Value, m_sldrBitmapY.Value, "Logo.bmp", regionmask, m_hdev)
         Else
             S2226_OverlayDel(0, m_hdev)
         End If
@@ -548,7 +545,7 @@ Partial Public Class Form1
             text_ovly.reserved = "0"
             text_ovly.text = txtOverlay.Text
             text_ovly.fontfile = Environment.GetEnvironmentVariable("windir") & "\fonts\arial.ttf"
-            S2226_OverlayTextIdx(1, XSlider.Value, YSlider.Value, text_ovly, effect, m_hdev)
+            S2226_OverlayTextIdx(1, XSlider.Value, YSlider.Value, text_ovly, regionmask, m_hdev)
         Else
             S2226_OverlayDel(1, m_hdev)
         End If
